@@ -51,6 +51,64 @@ Partial Public Class Connect
 
     Dim addInInstance As Object
 
+    ''' <summary>
+    ''' Office passes its Application object here. The host is told apart by its Name, then the
+    ''' menu is added and the auto-refresh timer is started for that host.
+    ''' </summary>
+    Public Sub OnConnection(ByVal application As Object, ByVal connectMode As Extensibility.ext_ConnectMode, ByVal addInInst As Object, ByRef custom As System.Array) Implements Extensibility.IDTExtensibility2.OnConnection
+        addInInstance = addInInst
+        General.LoadCredentials()
+        If InStr(application.Name, "Access") <> 0 Then
+            General.AccessApp = application
+            General.mApplicationType = General.SupportedOfficeApplicationsEnum.Access
+            General.bAccessConnected = True
+            AddMenu(application.CommandBars("Menu Bar"))
+            General.tAccessTimer = StartTimer(AddressOf SyncAccess)
+        ElseIf InStr(application.Name, "Excel") <> 0 Then
+            General.ExcelApp = application
+            General.mApplicationType = General.SupportedOfficeApplicationsEnum.Excel
+            General.bExcelConnected = True
+            AddMenu(application.CommandBars("Worksheet Menu Bar"))
+            AddHandler CType(application, Excel.Application).WorkbookActivate, AddressOf OnWorkbookActivate
+            General.tExcelTimer = StartTimer(AddressOf SyncExcel)
+        End If
+    End Sub
+
+    Public Sub OnStartupComplete(ByRef custom As System.Array) Implements Extensibility.IDTExtensibility2.OnStartupComplete
+    End Sub
+
+    ''' <summary>
+    ''' Adds the temporary "&amp;Dalrorex Bridge" popup to the menu bar, and the extra Get button to
+    ''' the popup with control id 30101. AccessAutoExit and ExcelAutoExit remove exactly these.
+    ''' </summary>
+    Private Sub AddMenu(ByVal menuBar As Object)
+        Dim menuPopup As CommandBarPopup = menuBar.Controls.Add(MsoControlType.msoControlPopup, , , , True)
+        menuPopup.Caption = "&Dalrorex Bridge"
+        GetButton = AddButton(menuPopup, "Get data")
+        SyncButton = AddButton(menuPopup, "Refresh data")
+        SettingsButton = AddButton(menuPopup, "Settings")
+        LogoutButton = AddButton(menuPopup, "Log out")
+        HelpButton = AddButton(menuPopup, "Help")
+        CheckUpdatesButton = AddButton(menuPopup, "Check for updates")
+        AboutButton = AddButton(menuPopup, "About")
+        GetButton2 = AddButton(menuBar.FindControl(, 30101, , , True), "Get Dalrorex Bridge data")
+    End Sub
+
+    Private Function AddButton(ByVal menuPopup As CommandBarPopup, ByVal caption As String) As CommandBarButton
+        AddButton = menuPopup.Controls.Add(MsoControlType.msoControlButton, , , , True)
+        AddButton.Caption = caption
+    End Function
+
+    ''' <summary>
+    ''' The refresh intervals are in minutes, so the timer ticks once a minute.
+    ''' </summary>
+    Private Function StartTimer(ByVal tick As EventHandler) As Windows.Forms.Timer
+        StartTimer = New Windows.Forms.Timer
+        StartTimer.Interval = 60000
+        AddHandler StartTimer.Tick, tick
+        StartTimer.Start()
+    End Function
+
     Public Sub OnBeginShutdown(ByRef custom As Array) Implements IDTExtensibility2.OnBeginShutdown
         Finish()
     End Sub
@@ -184,6 +242,10 @@ Partial Public Class Connect
             On Error Resume Next
             General.ExcelApp.DisplayAlerts = True
         End If
+    End Sub
+
+    Private Sub SettingsButton_Click(ByVal Ctrl As Microsoft.Office.Core.CommandBarButton, ByRef CancelDefault As Boolean) Handles SettingsButton.Click
+        General.ShowSettings()
     End Sub
 
     Private Sub CheckUpdatesButton_Click(ByVal Ctrl As Microsoft.Office.Core.CommandBarButton, ByRef CancelDefault As Boolean) Handles CheckUpdatesButton.Click

@@ -66,6 +66,9 @@ Module General
     Public mApplicationType As SupportedOfficeApplicationsEnum
     Public bExcelFormIsLocked As Boolean
     Public bAccessFormIsLocked As Boolean
+    Public Enum eShowWindowCommands
+        SW_SHOWNORMAL = 1
+    End Enum
     Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
     Private Function CreateGUID(Optional ByRef bCanonicalForm As Boolean = False) As String
         Dim Result As String

@@ -838,4 +838,234 @@ Namespace WSDalrorexBridgeAPI
             End Get
         End Property
     End Class
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.7.2612.0"),  _
+     System.SerializableAttribute(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://bridge.dalrorex.net/ws/literalTypes")>  _
+    Public Enum ObjectType
+        
+        '''<remarks/>
+        Table
+        
+        '''<remarks/>
+        View
+    End Enum
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.7.2612.0"),  _
+     System.SerializableAttribute(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://bridge.dalrorex.net/ws/literalTypes")>  _
+    Public Enum PrivilegeEnumType
+        
+        '''<remarks/>
+        [Select]
+        
+        '''<remarks/>
+        Insert
+        
+        '''<remarks/>
+        Update
+        
+        '''<remarks/>
+        Delete
+    End Enum
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.7.2612.0"),  _
+     System.SerializableAttribute(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://bridge.dalrorex.net/ws/literalTypes")>  _
+    Public Enum DalrorexBridgeColumnType
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlEnumAttribute("autonumber")>  _
+        AutoNumber
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlEnumAttribute("integer")>  _
+        [Integer]
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlEnumAttribute("number")>  _
+        Number
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlEnumAttribute("currency")>  _
+        Currency
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlEnumAttribute("date/time")>  _
+        DateTime
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlEnumAttribute("timestamp")>  _
+        Timestamp
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlEnumAttribute("yes/no")>  _
+        YesNo
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlEnumAttribute("shorttext")>  _
+        ShortText
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlEnumAttribute("text")>  _
+        Text
+        
+        '''<remarks/>
+        <System.Xml.Serialization.XmlEnumAttribute("password")>  _
+        Password
+    End Enum
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.7.2612.0"),  _
+     System.SerializableAttribute(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://bridge.dalrorex.net/ws/literalTypes")>  _
+    Public Enum DataPageAppTypes
+        
+        '''<remarks/>
+        DataPage
+    End Enum
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.7.2612.0"),  _
+     System.SerializableAttribute(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://bridge.dalrorex.net/ws/literalTypes")>  _
+    Public Enum DataPageDeploymentStatus
+        
+        '''<remarks/>
+        NotDeployed
+        
+        '''<remarks/>
+        Deployed
+    End Enum
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub SelectDataRawCompletedEventHandler(ByVal sender As Object, ByVal e As SelectDataRawCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub SelectDataXMLCompletedEventHandler(ByVal sender As Object, ByVal e As SelectDataXMLCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub InsertDataCompletedEventHandler(ByVal sender As Object, ByVal e As InsertDataCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub UpdateDataCompletedEventHandler(ByVal sender As Object, ByVal e As UpdateDataCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub DeleteDataCompletedEventHandler(ByVal sender As Object, ByVal e As DeleteDataCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub CreateEmptyTableCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub AddTableFieldCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub DropTableFieldCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub AlterTableFieldCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub GetTableDesignRawCompletedEventHandler(ByVal sender As Object, ByVal e As GetTableDesignRawCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub GetTableDesignCompletedEventHandler(ByVal sender As Object, ByVal e As GetTableDesignCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub CreateTableCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub ListObjectsCompletedEventHandler(ByVal sender As Object, ByVal e As ListObjectsCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub ProximitySearchByCoordinatesRawCompletedEventHandler(ByVal sender As Object, ByVal e As ProximitySearchByCoordinatesRawCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub ProximitySearchByCoordinatesCompletedEventHandler(ByVal sender As Object, ByVal e As ProximitySearchByCoordinatesCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub ProximitySearchByReferenceRawCompletedEventHandler(ByVal sender As Object, ByVal e As ProximitySearchByReferenceRawCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub ProximitySearchByReferenceCompletedEventHandler(ByVal sender As Object, ByVal e As ProximitySearchByReferenceCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub GetDataPageAppKeyCompletedEventHandler(ByVal sender As Object, ByVal e As GetDataPageAppKeyCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub GetDataPageDeploymentStatusCompletedEventHandler(ByVal sender As Object, ByVal e As GetDataPageDeploymentStatusCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub GetDataPageDeploymentCodeCompletedEventHandler(ByVal sender As Object, ByVal e As GetDataPageDeploymentCodeCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub DeployDataPageCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub UndeployDataPageCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub ListDataPagesRawCompletedEventHandler(ByVal sender As Object, ByVal e As ListDataPagesRawCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub ListDataPagesCompletedEventHandler(ByVal sender As Object, ByVal e As ListDataPagesCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub CreateDataPageCompletedEventHandler(ByVal sender As Object, ByVal e As CreateDataPageCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub CreateViewCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub ListFilesCompletedEventHandler(ByVal sender As Object, ByVal e As ListFilesCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub DeleteFileCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub DownloadFileCompletedEventHandler(ByVal sender As Object, ByVal e As DownloadFileCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub DownloadFileByNameCompletedEventHandler(ByVal sender As Object, ByVal e As DownloadFileByNameCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub UploadFileCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.7.2556.0")>  _
+    Public Delegate Sub SelectDataCompletedEventHandler(ByVal sender As Object, ByVal e As SelectDataCompletedEventArgs)
+    
 End Namespace
