@@ -69,7 +69,9 @@ Module General
     Public Enum eShowWindowCommands
         SW_SHOWNORMAL = 1
     End Enum
-    Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+    ' The strings are input only (LPCSTR), so they go as plain LPStr: a Declare's default copy-back
+    ' of a String argument fails for the Nothing that Help and Check for updates pass.
+    Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal lpOperation As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFile As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpParameters As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
     Private Function CreateGUID(Optional ByRef bCanonicalForm As Boolean = False) As String
         Dim Result As String
         Result = Guid.NewGuid().ToString()
