@@ -1,0 +1,41 @@
+Public Class ServiceTests
+    <Fact>
+    Public Sub LoginFormLooksUpTheAccountsBridgeAndCachesTheProfile()
+        Using session As New ExcelSession()
+            Dim login As New frmLogin()
+            GetType(frmLogin).GetMethod("frmLogin_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(login, {Nothing, EventArgs.Empty})
+            login.TextAccount.Text = "DEMO"
+            login.TextProfile.Text = "sales"
+            login.TextPassword.Text = "secret"
+            GetType(frmLogin).GetMethod("cmdOK_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(login, {Nothing, EventArgs.Empty})
+            Assert.False(General.bLoginCancelled)
+            Dim cached As General.CachedProfile = General.GetCachedProfile(False, "Book1")
+            Assert.Equal("secret", cached.Password)
+            Assert.Equal(session.Server.BaseUrl & "ws/api.asmx?wsdl", cached.WSDL)
+            Assert.Equal("", New clsws_RSAHelper().wsm_GetAccountWSDL("NOBODY"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpdateCheckOffersOnlyANewerVersion()
+        Using session As New ExcelSession()
+            Assert.Equal("http://downloads.example/RemoteSyncAgent-1.1.msi", New clsws_RSAHelper().wsm_CheckUpdate(1, 0))
+            Assert.Equal("", New clsws_RSAHelper().wsm_CheckUpdate(1, 1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WrongPasswordRaisesTheLoginErrorThatCallProxyAsksAgainFor()
+        Using session As New ExcelSession()
+            General.strWS_URL = session.Server.BaseUrl & "ws/api.asmx?wsdl"
+            Assert.Equal(vbObjectError & " Login", ListObjectsError("wrong"))
+        End Using
+    End Sub
+
+    ''' <summary>Err's number and source after the call, read as CallProxy reads them.</summary>
+    Private Shared Function ListObjectsError(ByVal password As String) As String
+        On Error Resume Next
+        Call New clsws_DalrorexBridgeAPI().wsm_ListObjects("DEMO", "sales", password)
+        Return Err.Number & " " & Err.Source
+    End Function
+End Class
