@@ -11,6 +11,8 @@ Public Module Program
     End Sub
 
     Private Sub RunRole()
+        ' Office reports what an add-in's window throws and carries on.
+        AddHandler Application.ThreadException, Sub(sender, e) Console.Error.WriteLine(e.Exception.ToString())
         Application.Run(New HostWindow(CStr(AppDomain.CurrentDomain.GetData("role"))))
     End Sub
 End Module
