@@ -9,7 +9,7 @@ dotnet build tests/DalrorexRemoteSyncAgent.Tests.vbproj -c Release -nologo -v qu
 dotnet build stubs/Uninstall/Uninstall.vbproj -c Release -nologo -v quiet
 
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
-export LD_LIBRARY_PATH="$PWD/stubs/native/bin" MONO_IOMAP=all
+export LD_LIBRARY_PATH="$PWD/stubs/native/bin"
 # The tests' registry writes (Mono's user registry under $HOME/.mono, its machine registry at
 # MONO_REGISTRY_PATH) go to a scratch folder, not to yours.
 scratch=$(mktemp -d)
