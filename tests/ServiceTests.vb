@@ -3,11 +3,11 @@ Public Class ServiceTests
     Public Sub LoginFormLooksUpTheAccountsBridgeAndCachesTheProfile()
         Using session As New ExcelSession()
             Dim login As New frmLogin()
-            GetType(frmLogin).GetMethod("frmLogin_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(login, {Nothing, EventArgs.Empty})
+            Raise(login, "frmLogin_Load")
             login.TextAccount.Text = "DEMO"
             login.TextProfile.Text = "sales"
             login.TextPassword.Text = "secret"
-            GetType(frmLogin).GetMethod("cmdOK_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(login, {Nothing, EventArgs.Empty})
+            Raise(login, "cmdOK_Click")
             Assert.False(General.bLoginCancelled)
             Dim cached As General.CachedProfile = General.GetCachedProfile(False, "Book1")
             Assert.Equal("secret", cached.Password)

@@ -52,3 +52,10 @@ Public Class ExcelSession
         probe.Stop()
     End Function
 End Class
+
+Public Module Forms
+    ''' <summary>Runs a form's event handler as Windows Forms would, without showing the form.</summary>
+    Public Sub Raise(ByVal form As Object, ByVal handler As String)
+        form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
+    End Sub
+End Module

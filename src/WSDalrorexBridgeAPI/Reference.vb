@@ -838,6 +838,7 @@ Namespace WSDalrorexBridgeAPI
             End Get
         End Property
     End Class
+    
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.7.2612.0"),  _
      System.SerializableAttribute(),  _

@@ -206,6 +206,7 @@ Public Class Worksheet
     End Property
 
     Public Shared Function ColumnNumber(ByVal letters As String) As Integer
+        ColumnNumber = 0
         For Each letter As Char In letters.ToUpperInvariant()
             ColumnNumber = ColumnNumber * 26 + (AscW(letter) - AscW("A"c) + 1)
         Next

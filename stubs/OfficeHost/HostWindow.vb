@@ -12,7 +12,7 @@ Public Class HostWindow
     Private addIn As IDTExtensibility2
     Private ribbon As Ribbon
     Private custom As Array = New Object() {}
-    Private ReadOnly menu As New MenuStrip()
+    Private ReadOnly menuStrip As New MenuStrip()
     Private ReadOnly ribbonBar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True}
     Private ReadOnly grid As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False}
     Private ReadOnly sheetTabs As New TabControl With {.Dock = DockStyle.Bottom, .Height = 26}
@@ -34,8 +34,8 @@ Public Class HostWindow
             AddHandler sheetTabs.SelectedIndexChanged, AddressOf SheetTabs_SelectedIndexChanged
         End If
         Controls.Add(ribbonBar)
-        Controls.Add(menu)
-        MainMenuStrip = menu
+        Controls.Add(menuStrip)
+        MainMenuStrip = menuStrip
     End Sub
 
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
@@ -59,17 +59,17 @@ Public Class HostWindow
 
     ''' <summary>The menu bar as the add-in left it, the host's own Window menu in the Excel role, and Exit.</summary>
     Private Sub ShowMenu()
-        menu.Items.Clear()
+        menuStrip.Items.Clear()
         For Each control As MenuControl In officeApp.CommandBars(1).Controls
-            menu.Items.Add(MenuItemFor(control))
+            menuStrip.Items.Add(MenuItemFor(control))
         Next
         If excelApp IsNot Nothing Then
             Dim window As New ToolStripMenuItem("&Window")
             window.DropDownItems.Add("New workbook", Nothing, Sub() excelApp.Workbooks.Add())
             window.DropDownItems.Add("Next workbook", Nothing, Sub() Run(Sub() excelApp.Activate(NextWorkbook())))
-            menu.Items.Add(window)
+            menuStrip.Items.Add(window)
         End If
-        menu.Items.Add("E&xit", Nothing, Sub() Close())
+        menuStrip.Items.Add("E&xit", Nothing, Sub() Close())
     End Sub
 
     Private Function MenuItemFor(ByVal control As MenuControl) As ToolStripMenuItem
