@@ -91,15 +91,13 @@ Public Class HostWindow
         Return books((books.IndexOf(excelApp.ActiveWorkbook) + 1) Mod books.Count)
     End Function
 
-    ''' <summary>Office reports what an add-in's callback throws and carries on.</summary>
+    ''' <summary>Runs a click, then shows the active sheet again; what it throws goes to the program's report.</summary>
     Private Sub Run(ByVal action As Action)
         Try
             action()
-        Catch ex As Exception
-            Console.Error.WriteLine(ex.ToString())
-            MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            shownRevision = -1
         End Try
-        shownRevision = -1
     End Sub
 
     Private Sub viewTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles viewTimer.Tick
