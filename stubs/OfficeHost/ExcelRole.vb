@@ -27,53 +27,60 @@ Public Class ExcelApplication
     End Sub
 End Class
 
-Public Class Workbooks
+''' <summary>An Excel collection: its items by 1-based number or by name in any case, and For Each.</summary>
+Public Class NamedItems(Of T)
     Implements IEnumerable
 
-    Private ReadOnly application As ExcelApplication
-    Private ReadOnly books As New List(Of Workbook)
-    Private created As Integer
+    Protected ReadOnly Items As New List(Of T)
+    Private ReadOnly nameFor As Func(Of T, String)
 
-    Public Sub New(ByVal application As ExcelApplication)
-        Me.application = application
+    Public Sub New(ByVal nameFor As Func(Of T, String))
+        Me.nameFor = nameFor
     End Sub
 
     Public ReadOnly Property Count As Integer
         Get
-            Return books.Count
+            Return Items.Count
         End Get
     End Property
 
-    ''' <summary>A workbook is found by its 1-based number or by its name, in any case.</summary>
-    Default Public ReadOnly Property Item(ByVal Index As Object) As Workbook
+    ''' <summary>Like Excel, a name or number that fits no item raises an error.</summary>
+    Default Public ReadOnly Property Item(ByVal Index As Object) As T
         Get
-            Return FindItem(books, Index, Function(b) b.Name)
+            If TypeOf Index Is String Then
+                For Each candidate As T In Items
+                    If String.Equals(nameFor(candidate), CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return candidate
+                Next
+            ElseIf CInt(Index) >= 1 AndAlso CInt(Index) <= Items.Count Then
+                Return Items(CInt(Index) - 1)
+            End If
+            Throw New ArgumentException("Subscript out of range: " & CStr(Index))
         End Get
     End Property
+
+    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return Items.GetEnumerator()
+    End Function
+End Class
+
+Public Class Workbooks
+    Inherits NamedItems(Of Workbook)
+
+    Private ReadOnly application As ExcelApplication
+    Private created As Integer
+
+    Public Sub New(ByVal application As ExcelApplication)
+        MyBase.New(Function(b) b.Name)
+        Me.application = application
+    End Sub
 
     ''' <summary>Opens a new workbook with one sheet and makes it the active one.</summary>
     Public Function Add() As Workbook
         created += 1
         Dim book As New Workbook(application, "Book" & created)
-        books.Add(book)
+        Items.Add(book)
         application.Activate(book)
         Return book
-    End Function
-
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return books.GetEnumerator()
-    End Function
-
-    ''' <summary>Finds an item by 1-based number or by name, raising an error when there is none.</summary>
-    Friend Shared Function FindItem(Of T)(ByVal items As List(Of T), ByVal Index As Object, ByVal nameFor As Func(Of T, String)) As T
-        If TypeOf Index Is String Then
-            For Each candidate As T In items
-                If String.Equals(nameFor(candidate), CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return candidate
-            Next
-        ElseIf CInt(Index) >= 1 AndAlso CInt(Index) <= items.Count Then
-            Return items(CInt(Index) - 1)
-        End If
-        Throw New ArgumentException("Subscript out of range: " & CStr(Index))
     End Function
 End Class
 
@@ -101,26 +108,15 @@ Public Class Workbook
 End Class
 
 Public Class Sheets
+    Inherits NamedItems(Of Worksheet)
     Implements Excel.Sheets
 
     Private ReadOnly book As Workbook
-    Private ReadOnly items As New List(Of Worksheet)
 
     Public Sub New(ByVal book As Workbook)
+        MyBase.New(Function(s) s.Name)
         Me.book = book
     End Sub
-
-    Public ReadOnly Property Count As Integer
-        Get
-            Return items.Count
-        End Get
-    End Property
-
-    Default Public ReadOnly Property Item(ByVal Index As Object) As Worksheet
-        Get
-            Return Workbooks.FindItem(items, Index, Function(s) s.Name)
-        End Get
-    End Property
 
     ''' <summary>
     ''' Adds a sheet named SheetN before Before, after After, or before the active sheet when
@@ -128,26 +124,22 @@ Public Class Sheets
     ''' </summary>
     Public Function Add(Optional ByVal Before As Object = Nothing, Optional ByVal After As Object = Nothing, Optional ByVal Count As Object = Nothing, Optional ByVal Type As Object = Nothing) As Worksheet
         Dim number As Integer = 1
-        While items.Exists(Function(s) String.Equals(s.Name, "Sheet" & number, StringComparison.OrdinalIgnoreCase))
+        While Items.Exists(Function(s) String.Equals(s.Name, "Sheet" & number, StringComparison.OrdinalIgnoreCase))
             number += 1
         End While
         Dim sheet As New Worksheet(book, "Sheet" & number)
         Dim position As Integer
         If TypeOf After Is Worksheet Then
-            position = items.IndexOf(After) + 1
+            position = Items.IndexOf(After) + 1
         ElseIf TypeOf Before Is Worksheet Then
-            position = items.IndexOf(Before)
+            position = Items.IndexOf(Before)
         Else
-            position = Math.Max(items.IndexOf(book.ActiveSheet), 0)
+            position = Math.Max(Items.IndexOf(book.ActiveSheet), 0)
         End If
-        items.Insert(position, sheet)
+        Items.Insert(position, sheet)
         book.ActiveSheet = sheet
         book.Application.Revision += 1
         Return sheet
-    End Function
-
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return items.GetEnumerator()
     End Function
 End Class
 
@@ -392,31 +384,17 @@ Public Class CustomProperty
     Public Property Value As Object
 End Class
 
-''' <summary>A sheet's or a workbook's custom properties, by 1-based number or by name.</summary>
+''' <summary>A sheet's or a workbook's custom properties.</summary>
 Public Class PropertyList
-    Implements IEnumerable
+    Inherits NamedItems(Of CustomProperty)
 
-    Protected ReadOnly Items As New List(Of CustomProperty)
-
-    Public ReadOnly Property Count As Integer
-        Get
-            Return Items.Count
-        End Get
-    End Property
-
-    Default Public ReadOnly Property Item(ByVal Index As Object) As CustomProperty
-        Get
-            Return Workbooks.FindItem(Items, Index, Function(p) p.Name)
-        End Get
-    End Property
+    Public Sub New()
+        MyBase.New(Function(p) p.Name)
+    End Sub
 
     Protected Function AddItem(ByVal Name As String, ByVal Value As Object) As CustomProperty
         AddItem = New CustomProperty With {.Name = Name, .Value = Value}
         Items.Add(AddItem)
-    End Function
-
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return Items.GetEnumerator()
     End Function
 End Class
 
