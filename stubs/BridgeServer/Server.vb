@@ -65,9 +65,9 @@ Public Class Server
         envelope.Load(request.InputStream)
         Dim names As New XmlNamespaceManager(envelope.NameTable)
         names.AddNamespace("soap", SoapNamespace)
-        Dim call_ As XmlElement = envelope.SelectSingleNode("/soap:Envelope/soap:Body/*", names)
+        Dim body As XmlElement = envelope.SelectSingleNode("/soap:Envelope/soap:Body/*", names)
         Dim args As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        For Each parameter As XmlNode In call_.ChildNodes
+        For Each parameter As XmlNode In body.ChildNodes
             If TypeOf parameter Is XmlElement Then args(parameter.LocalName) = parameter.InnerText
         Next
         Dim data As New XmlDocument()
