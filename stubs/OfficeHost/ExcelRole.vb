@@ -182,16 +182,16 @@ Public Class Worksheet
         End Get
     End Property
 
+    ''' <summary>The whole sheet, so clearing it clears every used cell.</summary>
     Public ReadOnly Property UsedRange As Range
         Get
-            Return New Range(Me, 1, 1, MaxRows, MaxColumns)
+            Return Cells
         End Get
     End Property
 
-    ''' <summary>Columns("A:IV") or Columns(3): whole columns.</summary>
+    ''' <summary>Columns("A:IV"): whole columns.</summary>
     Public ReadOnly Property Columns(ByVal Index As Object) As Range
         Get
-            If IsNumeric(Index) Then Return New Range(Me, 1, CInt(Index), MaxRows, CInt(Index))
             Dim letters() As String = CStr(Index).Split(":"c)
             Return New Range(Me, 1, ColumnNumber(letters(0)), MaxRows, ColumnNumber(letters(letters.Length - 1)))
         End Get
