@@ -52,10 +52,10 @@ InitError:
             Dim intIndex2 As Short
             Dim str_Message As String
             Dim soapError As System.Web.Services.Protocols.SoapException = CType(ex, System.Web.Services.Protocols.SoapException)
-            ' Only the text between the first "{" and the first "}" is shown, so "Fault {Bad
+            ' Only the text between the first "{" and the first "}" after it is shown, so "Fault {Bad
             ' profile} at x" gives "Bad profile". Without both braces the whole message is kept.
             intIndex1 = InStr(1, soapError.Message, "{")
-            intIndex2 = InStr(1, soapError.Message, "}")
+            intIndex2 = InStr(intIndex1 + 1, soapError.Message, "}")
             If intIndex1 <> 0 And intIndex2 <> 0 Then
                 str_Message = Mid(soapError.Message, intIndex1 + 1, intIndex2 - intIndex1 - 1)
             Else
@@ -63,7 +63,7 @@ InitError:
             End If
             ' A fault whose detail contains 1001 or 1002 is raised with source "Login" instead of
             ' the function name. It leaves here, so the message below never applies to it.
-            If InStr(1, soapError.Detail.InnerText, "1001") <> 0 Or InStr(1, soapError.Detail.InnerText, "1002") <> 0 Then
+            If soapError.Detail IsNot Nothing AndAlso (InStr(1, soapError.Detail.InnerText, "1001") <> 0 Or InStr(1, soapError.Detail.InnerText, "1002") <> 0) Then
                 Err.Raise(vbObjectError, "Login", str_Message)
             End If
 

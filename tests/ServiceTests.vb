@@ -25,10 +25,11 @@ Public Class ServiceTests
     End Sub
 
     <Fact>
-    Public Sub WrongPasswordRaisesTheLoginErrorThatCallProxyAsksAgainFor()
+    Public Sub FaultsRaiseTheLoginErrorOrTheServicesMessage()
         Using session As New ExcelSession()
             General.strWS_URL = session.Server.BaseUrl & "ws/api.asmx?wsdl"
             Assert.Equal(vbObjectError & " Login", ListObjectsError("wrong"))
+            Assert.Equal(vbObjectError & " SelectTableDesignRaw Invalid object name 'Gone'.", TableDesignError("Gone"))
         End Using
     End Sub
 
@@ -37,5 +38,12 @@ Public Class ServiceTests
         On Error Resume Next
         Call New clsws_DalrorexBridgeAPI().wsm_ListObjects("DEMO", "sales", password)
         Return Err.Number & " " & Err.Source
+    End Function
+
+    ''' <summary>Err's number, source and message after asking for a table the service does not have.</summary>
+    Private Shared Function TableDesignError(ByVal tableName As String) As String
+        On Error Resume Next
+        Call New clsws_DalrorexBridgeAPI().wsm_GetTableDesignRaw("DEMO", "sales", "secret", tableName)
+        Return Err.Number & " " & Err.Source & " " & Err.Description
     End Function
 End Class

@@ -46,7 +46,7 @@ Public Class Server
             Catch ex As Exception
                 status = 500
                 Dim code As String = If(TypeOf ex Is ServiceFault, DirectCast(ex, ServiceFault).Code, "")
-                body = Envelope("<soap:Fault><faultcode>soap:Client</faultcode><faultstring>" & Escape(ex.Message) & "</faultstring><detail><code>" & code & "</code></detail></soap:Fault>")
+                body = Envelope("<soap:Fault><faultcode>soap:Client</faultcode><faultstring>" & Escape(ex.Message) & "</faultstring>" & If(code = "", "", "<detail><code>" & code & "</code></detail>") & "</soap:Fault>")
             End Try
             Dim bytes() As Byte = Text.Encoding.UTF8.GetBytes(body)
             context.Response.StatusCode = status
