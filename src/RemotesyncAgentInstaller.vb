@@ -55,9 +55,10 @@ Imports System.Configuration.Install
     Public Overrides Sub Commit(ByVal savedState As System.Collections.IDictionary)
         ' Registry errors are swallowed so the base Commit below always runs.
         Try
-            ' The older edition's Excel entry is removed only when its Access entry exists, so a
-            ' machine holding just the Excel entry keeps it.
-            If My.Computer.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Office\Access\AddIns\DalrorexBridgeAgent.Access") IsNot Nothing Then
+            ' The older edition's entries are removed for each host that has one.
+            Dim oldAccessKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Office\Access\AddIns\DalrorexBridgeAgent.Access")
+            If oldAccessKey IsNot Nothing Then
+                oldAccessKey.Close()
                 Try
                     ' Each delete has its own Try, so a failure on one host's key still lets the
                     ' other be removed.
@@ -65,12 +66,12 @@ Imports System.Configuration.Install
                 Catch ex As Exception
 
                 End Try
-                Try
-                    My.Computer.Registry.LocalMachine.DeleteSubKeyTree("Software\Microsoft\Office\Excel\AddIns\DalrorexBridgeAgent.Excel")
-                Catch ex As Exception
-
-                End Try
             End If
+            Try
+                My.Computer.Registry.LocalMachine.DeleteSubKeyTree("Software\Microsoft\Office\Excel\AddIns\DalrorexBridgeAgent.Excel")
+            Catch ex As Exception
+
+            End Try
         Catch ex As Exception
 
         End Try

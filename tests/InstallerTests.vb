@@ -57,7 +57,7 @@ Public Class InstallerTests
     End Sub
 
     <Fact>
-    Public Sub CommitRemovesTheOlderEditionOnlyWhenItsAccessEntryExists()
+    Public Sub CommitRemovesTheOlderEditionsEntriesForEitherHost()
         AddEntries(olderAccessEntry, olderExcelEntry)
         Dim state As New Hashtable()
         Dim installer As New RemotesyncAgentInstaller()
@@ -69,6 +69,6 @@ Public Class InstallerTests
         state = New Hashtable()
         installer.Install(state)
         installer.Commit(state)
-        Assert.True(Exists(olderExcelEntry))
+        Assert.False(Exists(olderExcelEntry))
     End Sub
 End Class
