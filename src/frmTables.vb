@@ -77,7 +77,8 @@ Friend Class frmTables
         bWorking = True
 
         Try
-            ' The Finally block restores the ControlBox even if the transfer throws.
+            ' The Finally block restores the ControlBox, Cancel and closing even if the transfer
+            ' throws.
             Me.ControlBox = False
 
             If LocalCaller = "Access" Then
@@ -180,7 +181,7 @@ Friend Class frmTables
                 cmdOK.Enabled = True
                 CheckAutoSync.Enabled = True
                 bWorking = False
-                General.bExcelFormIsLocked = True
+                General.bExcelFormIsLocked = False
 
                 If (bSuccess) Then
                     Me.Close()
@@ -189,6 +190,8 @@ Friend Class frmTables
             End If
         Finally
             Me.ControlBox = True
+            cmdCancel.Enabled = True
+            bWorking = False
         End Try
 
     End Sub

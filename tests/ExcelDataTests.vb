@@ -22,6 +22,16 @@ Public Class ExcelDataTests
             Assert.Equal(30, ExcelCode.GetExcelProperty("Book1", "Products", "cbAutoRefreshInterval"))
             Assert.IsType(Of Date)(ExcelCode.GetExcelProperty("Book1", "Products", "cbRefreshLast"))
             Assert.Equal("Products_1", ExcelCode.CreateSheetName("Products"))
+
+            General.GetMode = True
+            General.Caller = "Excel"
+            Dim dialog As New frmTables()
+            Raise(dialog, "frmTables_Load")
+            dialog.ComboObject.Items.Add("Products")
+            dialog.ComboObject.SelectedIndex = 0
+            MessageBoxes.Answering(Sub() Raise(dialog, "cmdOK_Click"))
+            Assert.Equal(12, session.Sheet("Products_1").Cells(2, 2).Value)
+            Assert.False(General.bExcelFormIsLocked)
         End Using
     End Sub
 

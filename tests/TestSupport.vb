@@ -59,3 +59,20 @@ Public Module Forms
         form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
     End Sub
 End Module
+
+Public Module MessageBoxes
+    ''' <summary>Runs the action, closing each message box as soon as it shows, as a user pressing OK would.</summary>
+    Public Sub Answering(ByVal action As Action)
+        Dim answer As EventHandler = Sub()
+                                         For Each open As Windows.Forms.Form In Windows.Forms.Application.OpenForms
+                                             If open.GetType().DeclaringType Is GetType(Windows.Forms.MessageBox) Then open.Close() : Exit For
+                                         Next
+                                     End Sub
+        AddHandler Windows.Forms.Application.Idle, answer
+        Try
+            action()
+        Finally
+            RemoveHandler Windows.Forms.Application.Idle, answer
+        End Try
+    End Sub
+End Module
