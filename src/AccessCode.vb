@@ -438,11 +438,6 @@ Module AccessCode
         'pushing data back to Dalrorex performs a date conversion operation and does not return a date with a proper format
         '   Setting the locale to en-US fixes this.
 
-        If Not bCreateNew Then
-            ' From here on an error leaves the old table deleted. Refresh always passes bCreateNew
-            ' as False, so the table must already exist by this name or the handler runs.
-            db.TableDefs.Delete(strTableName)
-        End If
         ' Create Table definition with the table name
         tblDef = db.CreateTableDef(strTableName)
 
@@ -547,6 +542,27 @@ Module AccessCode
             Next
         End If
 
+        ' This second request fetches the records for the column list built above, before the old
+        ' table is touched. If it fails, the old table and its data stay as they were.
+        If Not CallProxy(True, 4, bIsView, objectFields, response, arrcbFields, strDalrorexObject, strTableName, String.Empty, sbColumns.ToString) Then
+
+            If Not tblDef Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(tblDef)
+            tblDef = Nothing
+            If Not db Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(db)
+            db = Nothing
+            System.Threading.Thread.CurrentThread.CurrentCulture = oldAccessCulture
+            If Silent Then
+                Return True
+            Else
+                Return bResult
+            End If
+        End If
+
+        If Not bCreateNew Then
+            ' From here on an error leaves the old table deleted. Refresh always passes bCreateNew
+            ' as False, so the table must already exist by this name or the handler runs.
+            db.TableDefs.Delete(strTableName)
+        End If
         ' Now append the data to the table
         db.TableDefs.Append(tblDef)
         System.Runtime.InteropServices.Marshal.ReleaseComObject(tblDef)
@@ -567,20 +583,6 @@ Module AccessCode
 
         If Not tblDef Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(tblDef)
         tblDef = Nothing
-        ' This second request fetches the records for the column list built above. If it fails,
-        ' the new empty table stays in place with its sync properties already saved.
-        If Not CallProxy(True, 4, bIsView, objectFields, response, arrcbFields, strDalrorexObject, strTableName, String.Empty, sbColumns.ToString) Then
-
-            If Not tblDef Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(tblDef)
-            tblDef = Nothing
-            If Not db Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(db)
-            db = Nothing
-            If Silent Then
-                Return True
-            Else
-                Return bResult
-            End If
-        End If
 
 
         ' We are ready to make a recordset for the data

@@ -610,6 +610,7 @@ Module ExcelCode
         ' above. For tables that list stays empty.
         If Not CallProxy(Nothing, 4, bIsView, varObjArray, strData, arrayFieldTypeLen, strDalrorexObject, String.Format("[{0}]{1}", strWorkbook, strSheet), strWorkbook, strBuilder.ToString()) Then
 
+            System.Threading.Thread.CurrentThread.CurrentCulture = lciCurrent
             If Silent Then Return True Else Exit Function
 
         End If
