@@ -317,7 +317,7 @@ Partial Public Class Connect
                     If DateAdd(DateInterval.Minute, CDbl(mintTimer), mLastTimeRefreshed) > Now Then GoTo LoopContinue 'interval not expired
                     ' A False result ends the whole pass, and the remaining tables wait for the
                     ' next tick. The running flag is cleared so that tick can start.
-                    If Not AccessCode.AccessSyncExistingTable(tableDataRow.Name, True) Then General.bAccessSyncNowRunning = False : Exit Sub
+                    If Not AccessCode.AccessSyncExistingTable(tableDataRow.Name, True) Then General.bAccessSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(tableDataRow) : tableDataRow = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(db) : db = Nothing : Exit Sub
                 End If
             End If
 LoopContinue:
@@ -360,7 +360,7 @@ LoopContinue:
                 If DateAdd(DateInterval.Minute, CDbl(mintTimer), mLastTimeRefreshed) >= Now Then GoTo LoopContinue 'interval not expired
                 ' A False result ends the whole pass across all workbooks. The remaining sheets
                 ' wait for the next tick.
-                If Not ExcelCode.ExcelSyncExistingTable(oD.Name, oWS.Name, True) Then General.bExcelSyncNowRunning = False : Exit Sub
+                If Not ExcelCode.ExcelSyncExistingTable(oD.Name, oWS.Name, True) Then General.bExcelSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(oWS) : oWS = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(oD) : oD = Nothing : Exit Sub
 LoopContinue:
                 ' Sheet and workbook wrappers are released on each iteration, so the host does not
                 ' keep references to books that are later closed.

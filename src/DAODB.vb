@@ -20,7 +20,7 @@ Module DAODB
                 dbThis.Properties(PropertyName).Value = PropertyValue
             Catch
                 'Create the property.
-                propertyObj = AccessApp.CurrentDb.CreateProperty(PropertyName, CShort(dao.DataTypeEnum.dbText), PropertyValue)
+                propertyObj = dbThis.CreateProperty(PropertyName, CShort(dao.DataTypeEnum.dbText), PropertyValue)
                 dbThis.Properties.Append(propertyObj)
             Finally
                 ' The COM reference is released on every path.

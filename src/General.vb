@@ -434,6 +434,7 @@ Module General
 Exit_:
         Exit Function
 Err_:
+        MessageBox.Show(Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Resume Exit_
     End Function
 

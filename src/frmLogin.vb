@@ -86,6 +86,10 @@ Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As S
     ' Cache under the name before clearing it, so the next load reads the active workbook name
     ' again.
     SetCachedProfile(bIsAccess, info, LoginWorkbookName)
+    If (Err.Number) Then
+        MessageBox.Show(Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Exit Sub
+    End If
     bLoginCancelled = False
     LoginWorkbookName = ""
 
