@@ -28,22 +28,16 @@ Public Class ServiceTests
     Public Sub FaultsRaiseTheLoginErrorOrTheServicesMessage()
         Using session As New ExcelSession()
             General.strWS_URL = session.Server.BaseUrl & "ws/api.asmx?wsdl"
-            Assert.Equal(vbObjectError & " Login", ListObjectsError("wrong"))
-            Assert.Equal(vbObjectError & " SelectTableDesignRaw Invalid object name 'Gone'.", TableDesignError("Gone"))
+            Dim bridge As New clsws_DalrorexBridgeAPI()
+            Assert.Equal(vbObjectError & " Login Invalid account, profile or password.", ErrorAfter(Sub() bridge.wsm_ListObjects("DEMO", "sales", "wrong")))
+            Assert.Equal(vbObjectError & " SelectTableDesignRaw Invalid object name 'Gone'.", ErrorAfter(Sub() bridge.wsm_GetTableDesignRaw("DEMO", "sales", "secret", "Gone")))
         End Using
     End Sub
 
-    ''' <summary>Err's number and source after the call, read as CallProxy reads them.</summary>
-    Private Shared Function ListObjectsError(ByVal password As String) As String
+    ''' <summary>Err's number, source and message after the call, read as CallProxy reads them.</summary>
+    Private Shared Function ErrorAfter(ByVal serviceCall As Action) As String
         On Error Resume Next
-        Call New clsws_DalrorexBridgeAPI().wsm_ListObjects("DEMO", "sales", password)
-        Return Err.Number & " " & Err.Source
-    End Function
-
-    ''' <summary>Err's number, source and message after asking for a table the service does not have.</summary>
-    Private Shared Function TableDesignError(ByVal tableName As String) As String
-        On Error Resume Next
-        Call New clsws_DalrorexBridgeAPI().wsm_GetTableDesignRaw("DEMO", "sales", "secret", tableName)
+        serviceCall()
         Return Err.Number & " " & Err.Source & " " & Err.Description
     End Function
 End Class
