@@ -121,7 +121,7 @@ Module AccessCode
         Dim link As String
         HWnd = AccessApp.hWndAccessApp()
         link = "http://help.vendor.example?p=252"
-        ShellExecute(HWnd, Nothing, link, Nothing, Nothing, 1)
+        ShellExecute(HWnd, Nothing, link, Nothing, Nothing, eShowWindowCommands.SW_SHOWNORMAL)
         ' <-- Online Help
     End Sub
 
@@ -142,7 +142,7 @@ Module AccessCode
         ' An empty result means there is nothing to open.
         If Not String.IsNullOrEmpty(link) Then
             Dim HWnd As Integer = AccessApp.hWndAccessApp()
-            ShellExecute(HWnd, Nothing, link, Nothing, Nothing, 1)
+            ShellExecute(HWnd, Nothing, link, Nothing, Nothing, eShowWindowCommands.SW_SHOWNORMAL)
         End If
     End Sub
 #End Region
@@ -570,15 +570,15 @@ Module AccessCode
 
         'Set the Dalrorex Sync properties
         ' --> Save the properties to the new table
-        SetProperty(strTableName, "cbRemoteSync", 1, True)
-        SetProperty(strTableName, "cbAutoRefresh", 1, bAutoSync)
+        SetProperty(strTableName, "cbRemoteSync", dbBoolean, True)
+        SetProperty(strTableName, "cbAutoRefresh", dbBoolean, bAutoSync)
         If bAutoSync Then
             ' The interval property is written only with auto sync on. The table is new, so no
             ' interval property exists otherwise.
-            SetProperty(strTableName, "cbAutoRefreshInterval", 4, lInterval)
+            SetProperty(strTableName, "cbAutoRefreshInterval", dbLong, lInterval)
         End If
-        SetProperty(strTableName, "cbObjectName", 10, strDalrorexObject)
-        SetProperty(strTableName, "cbView", 1, bIsView)
+        SetProperty(strTableName, "cbObjectName", dbText, strDalrorexObject)
+        SetProperty(strTableName, "cbView", dbBoolean, bIsView)
         ' <-- Save the properties to the new table
 
         If Not tblDef Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(tblDef)
@@ -679,7 +679,7 @@ Module AccessCode
         xrs = Nothing
 
         ' The refresh time (type 8, date) is written only after every record has been saved.
-        SetProperty(strTableName, "cbRefreshLast", 8, Now) ' Set the refresh date
+        SetProperty(strTableName, "cbRefreshLast", dbDate, Now) ' Set the refresh date
 
         bResult = True
 

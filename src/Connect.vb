@@ -288,9 +288,9 @@ Partial Public Class Connect
                 ' nothing.
                 General.bAccessSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(tableDataRow) : tableDataRow = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(db) : db = Nothing : Exit Sub
             Else
-                ' Tables whose Attributes have bit value 1 set are passed over without any
-                ' property checks, but they are still released at LoopContinue.
-                If (tableDataRow.Attributes And 1S) = 1S Then
+                ' Hidden tables are passed over without any property checks, but they are still
+                ' released at LoopContinue.
+                If (tableDataRow.Attributes And AccessCode.dbHiddenObject) = AccessCode.dbHiddenObject Then
                 Else
                     'skip system tables
                     If (tableDataRow.Attributes And DAO.TableDefAttributeEnum.dbSystemObject) = DAO.TableDefAttributeEnum.dbSystemObject Then GoTo LoopContinue

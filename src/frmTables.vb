@@ -221,9 +221,9 @@ Friend Class frmTables
 
             ' Save properties
             If strLastTable <> "" Then
-                SetProperty(strLastTable, "cbRemoteSync", 1, True)
-                SetProperty(strLastTable, "cbAutoRefresh", 1, CBool(CheckAutoSync.CheckState))
-                If ComboInterval.Enabled = True Then SetProperty(strLastTable, "cbAutoRefreshInterval", 4, GetComboInterval)
+                SetProperty(strLastTable, "cbRemoteSync", dbBoolean, True)
+                SetProperty(strLastTable, "cbAutoRefresh", dbBoolean, CBool(CheckAutoSync.CheckState))
+                If ComboInterval.Enabled = True Then SetProperty(strLastTable, "cbAutoRefreshInterval", dbLong, GetComboInterval)
             End If
 
             ' Load properties
@@ -348,9 +348,9 @@ Friend Class frmTables
                     ' listed.
                     For I = 0 To oDB.TableDefs.Count - 1
                         TempX = oDB.TableDefs(I)
-                        If (TempX.Attributes And 1) = 1 Then
+                        If (TempX.Attributes And dbHiddenObject) = dbHiddenObject Then
                             ' skip hidden
-                        ElseIf (TempX.Attributes And -2147483646) = -2147483646 Then
+                        ElseIf (TempX.Attributes And dbSystemObject) = dbSystemObject Then
                             ' skip system
                         Else
                             Found = False
