@@ -269,62 +269,62 @@ Partial Public Class Connect
         ' Guards against re-entry. DoEvents inside the loop can let another timer tick in, and
         ' that tick must return at once rather than start a second pass.
         If General.bAccessSyncNowRunning Or Not General.bAccessConnected Then Exit Sub
-        Dim tableDataRow As Object
+        Dim tableDef As Object
         General.bAccessSyncNowRunning = True
         ' CurrentDb gives a separate Database object on each call. This one is released when the
         ' pass ends.
         Dim db As Object = General.AccessApp.CurrentDb
         On Error Resume Next 'needed for tables without columns - system info
 
-        Dim mintTimer As Integer
+        Dim iInterval As Integer
 
         For t As Integer = 0 To db.TableDefs.Count - 1
-            tableDataRow = db.TableDefs(t)
+            tableDef = db.TableDefs(t)
             ' Keeps the host responsive during a long pass. Finish or logout can run here, which
             ' is why the connection is checked again straight after.
             System.Windows.Forms.Application.DoEvents()
             If General.bAccessConnected = False Then
                 ' Releases both COM references before leaving, so an interrupted pass holds
                 ' nothing.
-                General.bAccessSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(tableDataRow) : tableDataRow = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(db) : db = Nothing : Exit Sub
+                General.bAccessSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(tableDef) : tableDef = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(db) : db = Nothing : Exit Sub
             Else
                 ' Hidden tables are passed over without any property checks, but they are still
                 ' released at LoopContinue.
-                If (tableDataRow.Attributes And AccessCode.dbHiddenObject) = AccessCode.dbHiddenObject Then
+                If (tableDef.Attributes And AccessCode.dbHiddenObject) = AccessCode.dbHiddenObject Then
                 Else
                     'skip system tables
-                    If (tableDataRow.Attributes And DAO.TableDefAttributeEnum.dbSystemObject) = DAO.TableDefAttributeEnum.dbSystemObject Then GoTo LoopContinue
+                    If (tableDef.Attributes And DAO.TableDefAttributeEnum.dbSystemObject) = DAO.TableDefAttributeEnum.dbSystemObject Then GoTo LoopContinue
                     'check if remote sync enabled
-                    Dim vResult As Object = AccessCode.GetProperty(tableDataRow.Name, "cbRemoteSync")
+                    Dim vResult As Object = AccessCode.GetProperty(tableDef.Name, "cbRemoteSync")
                     If IsNothing(vResult) OrElse Not CBool(vResult) Then GoTo LoopContinue
-                    vResult = AccessCode.GetProperty(tableDataRow.Name, "cbAutoRefresh")
+                    vResult = AccessCode.GetProperty(tableDef.Name, "cbAutoRefresh")
                     If IsNothing(vResult) OrElse Not CBool(vResult) Then GoTo LoopContinue
-                    vResult = AccessCode.GetProperty(tableDataRow.Name, "cbAutoRefreshInterval")
+                    vResult = AccessCode.GetProperty(tableDef.Name, "cbAutoRefreshInterval")
                     If IsNothing(vResult) OrElse Not IsNumeric(vResult) Then GoTo LoopContinue 'has interval settings
-                    mintTimer = CInt(vResult)
+                    iInterval = CInt(vResult)
                     ' Allowed range is 1 to 3600 minutes. Values outside it disable auto refresh
                     ' for the table. CInt rounds a fractional setting to the nearest even integer
                     ' at .5, so 15.5 becomes 16.
-                    If mintTimer < 1 Or mintTimer > 3600 Then GoTo LoopContinue 'timer update should be between 1 and 3600 minutes
-                    vResult = AccessCode.GetProperty(tableDataRow.Name, "cbRefreshLast")
+                    If iInterval < 1 Or iInterval > 3600 Then GoTo LoopContinue 'timer update should be between 1 and 3600 minutes
+                    vResult = AccessCode.GetProperty(tableDef.Name, "cbRefreshLast")
                     ' A table with no valid cbRefreshLast date is never auto-refreshed. It needs a
                     ' first refresh that writes this property before the timer will pick it up.
                     If IsNothing(vResult) OrElse Not IsDate(vResult) Then GoTo LoopContinue 'last refresh date
-                    Dim mLastTimeRefreshed As Date = CDate(vResult)
+                    Dim lastRefreshed As Date = CDate(vResult)
                     ' Strict comparison, so a table is refreshed once Now reaches the due time.
                     ' Example: with an interval of 30 and a last refresh at 09:40, the table is
                     ' skipped until 10:10.
-                    If DateAdd(DateInterval.Minute, CDbl(mintTimer), mLastTimeRefreshed) > Now Then GoTo LoopContinue 'interval not expired
+                    If DateAdd(DateInterval.Minute, CDbl(iInterval), lastRefreshed) > Now Then GoTo LoopContinue 'interval not expired
                     ' A False result ends the whole pass, and the remaining tables wait for the
                     ' next tick. The running flag is cleared so that tick can start.
-                    If Not AccessCode.AccessSyncExistingTable(tableDataRow.Name, True) Then General.bAccessSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(tableDataRow) : tableDataRow = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(db) : db = Nothing : Exit Sub
+                    If Not AccessCode.AccessSyncExistingTable(tableDef.Name, True) Then General.bAccessSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(tableDef) : tableDef = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(db) : db = Nothing : Exit Sub
                 End If
             End If
 LoopContinue:
             ' Each TableDef is released as soon as it has been checked, so the loop never keeps
             ' more than one alive.
-            Runtime.InteropServices.Marshal.ReleaseComObject(tableDataRow)
-            tableDataRow = Nothing
+            Runtime.InteropServices.Marshal.ReleaseComObject(tableDef)
+            tableDef = Nothing
         Next
         General.bAccessSyncNowRunning = False
         Runtime.InteropServices.Marshal.ReleaseComObject(db) : db = Nothing
@@ -334,41 +334,41 @@ LoopContinue:
         If General.bExcelSyncNowRunning Or Not General.bExcelConnected Then Exit Sub
         General.bExcelSyncNowRunning = True
         On Error Resume Next 'needed for tables without columns - system info
-        Dim oD As Excel.Workbook, oWS As Excel.Worksheet
-        Dim mintTimer As Integer
-        For Each oD In General.ExcelApp.Workbooks
-            For Each oWS In oD.Worksheets
+        Dim oWB As Excel.Workbook, oWS As Excel.Worksheet
+        Dim iInterval As Integer
+        For Each oWB In General.ExcelApp.Workbooks
+            For Each oWS In oWB.Worksheets
                 If General.bExcelConnected = False Then General.bExcelSyncNowRunning = False : Exit Sub
                 ' Settings are looked up by workbook name and sheet name. Every sheet of every
                 ' open workbook is checked on each tick.
-                Dim vResult As Object = ExcelCode.GetExcelProperty(oD.Name, oWS.Name, "cbRemoteSync")
+                Dim vResult As Object = ExcelCode.GetExcelProperty(oWB.Name, oWS.Name, "cbRemoteSync")
                 If IsNothing(vResult) Then GoTo LoopContinue
                 If Not CBool(vResult) Then GoTo LoopContinue
-                vResult = ExcelCode.GetExcelProperty(oD.Name, oWS.Name, "cbAutoRefresh")
+                vResult = ExcelCode.GetExcelProperty(oWB.Name, oWS.Name, "cbAutoRefresh")
                 If IsNothing(vResult) Then GoTo LoopContinue
                 If Not CBool(vResult) Then GoTo LoopContinue
-                vResult = ExcelCode.GetExcelProperty(oD.Name, oWS.Name, "cbAutoRefreshInterval")
+                vResult = ExcelCode.GetExcelProperty(oWB.Name, oWS.Name, "cbAutoRefreshInterval")
                 If IsNothing(vResult) OrElse Not IsNumeric(vResult) Then GoTo LoopContinue 'has interval settings
-                mintTimer = CInt(vResult)
-                If mintTimer < 1 Or mintTimer > 3600 Then GoTo LoopContinue 'timer update should be between 1 and 3600 minutes
-                vResult = ExcelCode.GetExcelProperty(oD.Name, oWS.Name, "cbRefreshLast")
+                iInterval = CInt(vResult)
+                If iInterval < 1 Or iInterval > 3600 Then GoTo LoopContinue 'timer update should be between 1 and 3600 minutes
+                vResult = ExcelCode.GetExcelProperty(oWB.Name, oWS.Name, "cbRefreshLast")
                 If IsNothing(vResult) OrElse Not IsDate(vResult) Then GoTo LoopContinue 'last refresh date
-                Dim mLastTimeRefreshed As Date = CDate(vResult)
+                Dim lastRefreshed As Date = CDate(vResult)
                 ' Unlike the Access pass, this uses >=, so a sheet is refreshed only once Now is
                 ' strictly past the due time. Example: with an interval of 15 and a last refresh
                 ' at 10:00, the refresh happens only after 10:15.
-                If DateAdd(DateInterval.Minute, CDbl(mintTimer), mLastTimeRefreshed) >= Now Then GoTo LoopContinue 'interval not expired
+                If DateAdd(DateInterval.Minute, CDbl(iInterval), lastRefreshed) >= Now Then GoTo LoopContinue 'interval not expired
                 ' A False result ends the whole pass across all workbooks. The remaining sheets
                 ' wait for the next tick.
-                If Not ExcelCode.ExcelSyncExistingTable(oD.Name, oWS.Name, True) Then General.bExcelSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(oWS) : oWS = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(oD) : oD = Nothing : Exit Sub
+                If Not ExcelCode.ExcelSyncExistingTable(oWB.Name, oWS.Name, True) Then General.bExcelSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(oWS) : oWS = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(oWB) : oWB = Nothing : Exit Sub
 LoopContinue:
                 ' Sheet and workbook wrappers are released on each iteration, so the host does not
                 ' keep references to books that are later closed.
                 Runtime.InteropServices.Marshal.ReleaseComObject(oWS)
                 oWS = Nothing
             Next
-            Runtime.InteropServices.Marshal.ReleaseComObject(oD)
-            oD = Nothing
+            Runtime.InteropServices.Marshal.ReleaseComObject(oWB)
+            oWB = Nothing
         Next
         General.bExcelSyncNowRunning = False
     End Sub

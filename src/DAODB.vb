@@ -34,7 +34,7 @@ Module DAODB
     ''' Returns the property as text. If it is missing, the default is returned, or an empty string
     ''' when no default is given.
     ''' </summary>
-    Public Function GetAccessDBProperty(ByRef PropertyName As String, Optional ByRef Default_Renamed As String = Nothing) As String
+    Public Function GetAccessDBProperty(ByRef PropertyName As String, Optional ByRef DefaultValue As String = Nothing) As String
         Dim dbThis As dao.Database
         Dim propertyVar As Object
         GetAccessDBProperty = String.Empty
@@ -44,9 +44,9 @@ Module DAODB
                 propertyVar = dbThis.Properties(PropertyName).Value
                 GetAccessDBProperty = CStr(propertyVar)
             Catch
-                propertyVar = Default_Renamed
-                If Default_Renamed IsNot Nothing Then
-                    GetAccessDBProperty = Default_Renamed
+                propertyVar = DefaultValue
+                If DefaultValue IsNot Nothing Then
+                    GetAccessDBProperty = DefaultValue
                 End If
             Finally
                 Marshal.ReleaseComObject(dbThis)

@@ -460,7 +460,7 @@ Err_:
         ExcelApp.Workbooks(WorkbookName).CustomDocumentProperties.Add(PropertyName, False, MsoDocProperties.msoPropertyTypeString, PropertyValue)
     End Sub
 
-    Function GetExcelWorkbookProperty(ByRef WorkbookName As String, ByRef PropertyName As String, Optional ByRef Default_Renamed As String = Nothing) As String
+    Function GetExcelWorkbookProperty(ByRef WorkbookName As String, ByRef PropertyName As String, Optional ByRef DefaultValue As String = Nothing) As String
         If String.IsNullOrEmpty(WorkbookName) Then
             WorkbookName = ExcelApp.ActiveWorkbook.Name
         End If
@@ -475,7 +475,7 @@ Err_:
                 End If
             Next i
         End With
-        GetExcelWorkbookProperty = Default_Renamed
+        GetExcelWorkbookProperty = DefaultValue
     End Function
 
     Function CallProxy(ByRef IsAccess As Boolean, ByVal callType As Byte, ByRef bIsView As Boolean, ByRef res1() As Object, ByRef res2 As String, _
