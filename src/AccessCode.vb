@@ -39,7 +39,6 @@ Module AccessCode
         Dim ListOfObjects As String() = Nothing
         Dim frmT As frmTables, i As Integer
 
-        Dim blankdoc As New System.Xml.XmlDocument
         Dim hasPrivilege As Boolean
         ' When the catalog request fails, no dialog is shown.
         If Not CallProxy(True, 1, False, Catalog, Nothing, ListOfObjects, String.Empty, String.Empty, String.Empty, String.Empty) Then Exit Sub
@@ -127,10 +126,10 @@ Module AccessCode
 
     Public Sub AccessShowAbout()
         ' Show About Form -->
-        Dim objForm As frmAbout, c As System.Windows.Forms.DialogResult
+        Dim objForm As frmAbout
         Using New Connect.EnableThemingInScope(True)
             objForm = New frmAbout
-            c = objForm.ShowDialog
+            objForm.ShowDialog()
             objForm.Dispose()
         End Using
         ' <-- Show About Form

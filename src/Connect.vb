@@ -314,7 +314,7 @@ Partial Public Class Connect
                     ' Strict comparison, so a table is refreshed once Now reaches the due time.
                     ' Example: with an interval of 30 and a last refresh at 09:40, the table is
                     ' skipped until 10:10.
-                    If DateAdd(DateInterval.Minute, CDbl(iInterval), lastRefreshed) > Now Then GoTo LoopContinue 'interval not expired
+                    If DateAdd(DateInterval.Minute, iInterval, lastRefreshed) > Now Then GoTo LoopContinue 'interval not expired
                     ' A False result ends the whole pass, and the remaining tables wait for the
                     ' next tick. The running flag is cleared so that tick can start.
                     If Not AccessCode.AccessSyncExistingTable(tableDef.Name, True) Then General.bAccessSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(tableDef) : tableDef = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(db) : db = Nothing : Exit Sub
@@ -357,7 +357,7 @@ LoopContinue:
                 ' Unlike the Access pass, this uses >=, so a sheet is refreshed only once Now is
                 ' strictly past the due time. Example: with an interval of 15 and a last refresh
                 ' at 10:00, the refresh happens only after 10:15.
-                If DateAdd(DateInterval.Minute, CDbl(iInterval), lastRefreshed) >= Now Then GoTo LoopContinue 'interval not expired
+                If DateAdd(DateInterval.Minute, iInterval, lastRefreshed) >= Now Then GoTo LoopContinue 'interval not expired
                 ' A False result ends the whole pass across all workbooks. The remaining sheets
                 ' wait for the next tick.
                 If Not ExcelCode.ExcelSyncExistingTable(oWB.Name, oWS.Name, True) Then General.bExcelSyncNowRunning = False : Runtime.InteropServices.Marshal.ReleaseComObject(oWS) : oWS = Nothing : Runtime.InteropServices.Marshal.ReleaseComObject(oWB) : oWB = Nothing : Exit Sub

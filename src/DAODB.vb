@@ -44,7 +44,6 @@ Module DAODB
                 propertyVar = dbThis.Properties(PropertyName).Value
                 GetAccessDBProperty = CStr(propertyVar)
             Catch
-                propertyVar = DefaultValue
                 If DefaultValue IsNot Nothing Then
                     GetAccessDBProperty = DefaultValue
                 End If

@@ -22,7 +22,6 @@ Module ExcelCode
         Dim CBBridgeObject As WSDalrorexBridgeAPI.DalrorexBridgeObject
         Dim strObjectName As String = Nothing
         Dim Tables() As String = Nothing
-        Dim docXML As New XmlDocument
 
         If Not CallProxy(Nothing, 1, Nothing, ActiveObject, strObjectName, Tables, , , , ) Then Exit Sub
 
@@ -80,11 +79,9 @@ Module ExcelCode
 
         End If
 
-        Dim res As DialogResult
-
         Using New Connect.EnableThemingInScope(True)
 
-            res = f.ShowDialog()
+            f.ShowDialog()
             f.Dispose()
 
         End Using
@@ -125,12 +122,10 @@ Module ExcelCode
     Public Sub ExcelShowAbout()
 
         Dim f As frmAbout
-        Dim res As DialogResult
-
         Using New Connect.EnableThemingInScope(True)
 
             f = New frmAbout
-            res = f.ShowDialog()
+            f.ShowDialog()
             f.Dispose()
 
         End Using

@@ -193,15 +193,12 @@ Module General
         SaveSetting(cAppName, cRegSectionConnection, cRegKeyTimeout, CStr(lTimeout))
 
         If bAccessConnected Then
-            Dim bCreated As Boolean
-
             SetAccessDBProperty(cbWSDL, cp.WSDL)
             Dim GUID As String
 
             GUID = GetAccessDBProperty(cbGUID, Nothing)
             If GUID = Nothing Then
-                bCreated = True
-                GUID = CreateGUID(bCreated)
+                GUID = CreateGUID(True)
                 SetAccessDBProperty(cbGUID, GUID)
 
             End If
@@ -209,15 +206,12 @@ Module General
 
         End If
         If bExcelConnected Then
-            Dim bCreated As Boolean
-
             SetExcelWorkbookProperty(WorkbookName, cbWSDL, cp.WSDL)
             Dim GUID As String
 
             GUID = GetExcelWorkbookProperty(WorkbookName, cbGUID, Nothing)
             If GUID = Nothing Then
-                bCreated = True
-                GUID = CreateGUID(bCreated)
+                GUID = CreateGUID(True)
                 SetExcelWorkbookProperty(WorkbookName, cbGUID, GUID)
 
             End If

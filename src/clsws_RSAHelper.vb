@@ -11,8 +11,6 @@ Friend Class clsws_RSAHelper
         MyBase.New()
         On Error GoTo InitError
 
-        Dim str_request As String = ""
-
         c_WSDL_URL = General.strWS_Helper_URL
         wsRSAHelper = New WSRSA.RemoteSyncHelper
         wsRSAHelper.Url = c_WSDL_URL

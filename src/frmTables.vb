@@ -431,16 +431,11 @@ Friend Class frmTables
         ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Prevents user from closing form while transfer is in progress
 
-        Dim Cancel As Boolean = eventArgs.Cancel
-        Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-
         ' Only user-initiated closes are blocked. Other close reasons, such as a Windows shutdown,
         ' pass through.
-        If bWorking And UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
-            Cancel = True
+        If bWorking And eventArgs.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+            eventArgs.Cancel = True
         End If
-
-        eventArgs.Cancel = Cancel
     End Sub
 
 #End Region
